@@ -406,6 +406,7 @@ Public Class Notater
 
             aFretboard.FretNumber = aFretNo
             TextBox2.Visible = False
+            SplitContainer1.Panel1.Invalidate()
             isEditingFret = False
 
         End If

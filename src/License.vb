@@ -1,0 +1,5 @@
+''' <summary>
+''' Shows the program's licence text; OK closes it.
+''' </summary>
+Public Class License
+End Class
