@@ -102,6 +102,20 @@ Public Class NotaterTests
         Return Dialog
     End Function
 
+    ''' <summary>
+    ''' Does Action and returns what it printed, where the Word stand-in reports each picture.
+    ''' </summary>
+    Private Shared Function Printed(ByVal Action As Action) As String
+        Dim Out As New IO.StringWriter, Before = Console.Out
+        Console.SetOut(Out)
+        Try
+            Action()
+        Finally
+            Console.SetOut(Before)
+        End Try
+        Return Out.ToString
+    End Function
+
     <Fact>
     Sub Start_FillsThePaletteFromPaletteXml()
         IO.File.WriteAllText(PalettePath, "<ArrayOfFretboard><Fretboard><Chord>Em</Chord></Fretboard></ArrayOfFretboard>")
@@ -232,33 +246,23 @@ Public Class NotaterTests
         Form.Button7.PerformClick()
         Raise(Form.SplitContainer1.Panel2, "Click", Mouse(30, 500))
         Form.TextBox1.Text = "B"
-        Dim Out As New IO.StringWriter, Before = Console.Out
-        Console.SetOut(Out)
-        Try
-            For Each Button In {Form.Button1, Form.Button6, Form.Button5, Form.Button4}
-                Button.PerformClick()
-            Next
-        Finally
-            Console.SetOut(Before)
-        End Try
+        Dim Out = Printed(Sub()
+                              For Each Button In {Form.Button1, Form.Button6, Form.Button5, Form.Button4}
+                                  Button.PerformClick()
+                              Next
+                          End Sub)
         Assert.Equal("A", Palette().Cast(Of Global.Notater.Fretboard).Single().Chord)
         Assert.Equal("B", Board().Chord)
-        Assert.Equal("", Out.ToString)
+        Assert.Equal("", Out)
     End Sub
 
     <Fact>
     Sub AddToWord_InsertsTheSelectedDiagramAsPng()
         Start()
         Form.Button7.PerformClick()
-        Dim Out As New IO.StringWriter, Before = Console.Out
-        Console.SetOut(Out)
-        Try
-            Form.Button4.PerformClick()
-        Finally
-            Console.SetOut(Before)
-        End Try
-        Dim Found = Text.RegularExpressions.Regex.Match(Out.ToString, "Word: inserted picture (.*chord\d+\.png) into Document\d")
-        Assert.True(Found.Success, Out.ToString)
+        Dim Out = Printed(Sub() Form.Button4.PerformClick())
+        Dim Found = Text.RegularExpressions.Regex.Match(Out, "Word: inserted picture (.*chord\d+\.png) into Document\d")
+        Assert.True(Found.Success, Out)
         ' GDI+ takes the backslash in the path literally, so it stands in the file's name.
         Dim Picture = Found.Groups(1).Value, Where = Picture.Substring(0, Picture.LastIndexOf("/") + 1)
         Assert.Contains(Picture.Substring(Where.Length), New IO.DirectoryInfo(Where).GetFiles().Select(Function(f) f.Name))
