@@ -98,7 +98,9 @@ Public Class Notater
         ' The highlight is 5.65 x 7.9 cells, a little taller than a thumbnail cell.
         Dim rect = New Rectangle(Displace, New Size(New Point(Gridspacing.X * 5.65, Gridspacing.Y * 7.9)))
         g.FillRectangle(Brushes.Aqua, rect)
-        g.DrawRectangle(New Pen(Color.Blue, 0.5), rect)
+        Dim Pen As Pen = New Pen(Color.Blue, 0.5)
+        g.DrawRectangle(Pen, rect)
+        Pen.Dispose()
 
     End Sub
     ''' <summary>
@@ -149,6 +151,7 @@ Public Class Notater
 
             Next
         Next
+        fnt.Dispose()
         fnt = New Font("Times New Roman", PenWidth * 14, FontStyle.Bold Or FontStyle.Italic)
         For i = 0 To 5
             ' 1 marks a muted string with "x" and 2 an open string with "o". Any other value draws
@@ -160,6 +163,7 @@ Public Class Notater
                 g.DrawString("o", fnt, Brushes.Black, CType(New Point(Origin.X, Origin.Y + Gridspacing.Y * (i + 1)), PointF))
             End If
         Next
+        fnt.Dispose()
         fnt = New Font("Arial", PenWidth * 10, FontStyle.Bold Or FontStyle.Italic)
         ' A fret number equal to Nothing (0 for a number) draws no label. ParseFretBox returns 0
         ' for empty or non-numeric input.
@@ -168,6 +172,7 @@ Public Class Notater
         End If
             ' A barre is a vertical bar, four pen widths thick, in the middle of column Barre(0),
             ' running from string Barre(1) to Barre(2).
+            Pen.Dispose()
             Pen = New Pen(Brush, 4 * PenWidth)
             If Fretboard.Barre IsNot Nothing Then
                 If Fretboard.Barre(1) < Fretboard.Barre(2) Then
@@ -178,6 +183,9 @@ Public Class Notater
                           New Point(Origin.X + Int(Gridspacing.X * (Fretboard.Barre(0) + 0.5 + Offset)), Origin.Y + Gridspacing.Y * (Fretboard.Barre(2) + Adjustment)))
                 End If
             End If
+        Pen.Dispose()
+        Brush.Dispose()
+        fnt.Dispose()
     End Sub
     ''' <summary>
     ''' Starts a possible barre. The column and string under the cursor go into a new Barre array.
