@@ -124,8 +124,8 @@ Public Class Notater
         If Fretboard.Chord IsNot Nothing Or Not Fretboard.Chord = "" Then
             ' Roughly centres the name over the grid. At PenWidth 2, "Am" starts 0.5 * (45 * 4.6 -
             ' 24) = 91.5 px right of Origin.X.
-            g.DrawString(Fretboard.Chord, fnt, Brushes.Black, CType(New Point(Origin.X + 0.5 * (Gridspacing.X * (4 + Offset) _
-                                                       - (Fretboard.Chord.Length - 1) * PenWidth * 12), Origin.Y), PointF))
+            g.DrawString(Fretboard.Chord, fnt, Brushes.Black, New Point(Origin.X + 0.5 * (Gridspacing.X * (4 + Offset) _
+                                                       - (Fretboard.Chord.Length - 1) * PenWidth * 12), Origin.Y))
         End If
 
         For i = 0 To 5
@@ -157,10 +157,10 @@ Public Class Notater
             ' 1 marks a muted string with "x" and 2 an open string with "o". Any other value draws
             ' nothing.
             If Fretboard.Strings(i) = 1 Then
-                g.DrawString("x", fnt, Brushes.Black, CType(New Point(Origin.X, Origin.Y + Gridspacing.Y * (i + 1)), PointF))
+                g.DrawString("x", fnt, Brushes.Black, New Point(Origin.X, Origin.Y + Gridspacing.Y * (i + 1)))
             End If
             If Fretboard.Strings(i) = 2 Then
-                g.DrawString("o", fnt, Brushes.Black, CType(New Point(Origin.X, Origin.Y + Gridspacing.Y * (i + 1)), PointF))
+                g.DrawString("o", fnt, Brushes.Black, New Point(Origin.X, Origin.Y + Gridspacing.Y * (i + 1)))
             End If
         Next
         fnt.Dispose()
