@@ -409,10 +409,7 @@ Public Class Notater
         If e.KeyCode = Keys.Enter Then
             ' Keeps Enter from reaching the single-line text box as a key press.
             e.SuppressKeyPress = True
-            Dim aFretNo As Integer
-            aFretNo = ParseFretBox(TextBox2.Text)
-
-            aFretboard.FretNumber = aFretNo
+            aFretboard.FretNumber = ParseFretBox(TextBox2.Text)
             TextBox2.Visible = False
             SplitContainer1.Panel1.Invalidate()
             isEditingFret = False
@@ -601,9 +598,7 @@ Public Class Notater
         dialog.Title = "Read Palette from File"
         dialog.RestoreDirectory = True
         If (dialog.ShowDialog() = DialogResult.OK) Then
-            Dim aString As String
-            aString = dialog.FileName
-            ReadPaletteFromDisk(aString)
+            ReadPaletteFromDisk(dialog.FileName)
         End If
     End Sub
 
