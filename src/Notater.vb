@@ -14,8 +14,8 @@ Public Class Notater
     ''' 0..5.
     ''' </summary>
     Dim Barre(2) As Integer
-    Dim aBarre(2) As Integer
-    Dim anotherBarre(2) As Integer
+    Dim previousBarre(2) As Integer
+    Dim barreAtMouseDown(2) As Integer
 
 
     ''' <summary>
@@ -189,7 +189,7 @@ Public Class Notater
     End Sub
     ''' <summary>
     ''' Starts a possible barre. The column and string under the cursor go into a new Barre array.
-    ''' anotherBarre keeps the board's earlier barre for MouseUp to compare.
+    ''' barreAtMouseDown keeps the board's earlier barre for MouseUp to compare.
     ''' </summary>
     Private Sub Panel1_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles SplitContainer1.Panel1.MouseDown
         Dim Cursor As Point = New Point(e.X, e.Y)
@@ -205,7 +205,7 @@ Public Class Notater
             hasBarre = False
 
         End If
-        anotherBarre = aFretboard.Barre
+        barreAtMouseDown = aFretboard.Barre
 
         ' ReDim gives a fresh array, so the array the board already holds from an earlier drag is
         ' left alone. A press outside every column leaves Barre(0) at 0.
@@ -241,8 +241,8 @@ Public Class Notater
                 ' Column strip 7 rows tall, starting 1.05 rows below Origin.Y, so it covers the
                 ' whole bar.
                 Dim rect As Rectangle = New Rectangle(New Point(Origin.X + Int(Gridspacing.X * (aFretboard.Barre(0) + Offset)), Origin.Y + Int(Gridspacing.Y * (Adjustment - 0.75))), New Size(New Point(Gridspacing.X, Gridspacing.Y * 7)))
-                If Not anotherBarre Is Nothing Then
-                    If anotherBarre(0) = Barre(0) Then
+                If Not barreAtMouseDown Is Nothing Then
+                    If barreAtMouseDown(0) = Barre(0) Then
                         aFretboard.Barre = Nothing
                     End If
                 End If
@@ -271,13 +271,13 @@ Public Class Notater
                 If rect.Contains(Cursor) Then
                     ' Keeps the previous barre so its old column can be repainted if the bar moves
                     ' to another column.
-                    If hasBarre Then aBarre = aFretboard.Barre
+                    If hasBarre Then previousBarre = aFretboard.Barre
                     ' The board now shares the Barre array. Setting element 2 here also updates
                     ' Barre until the next MouseDown replaces it.
                     aFretboard.Barre = Barre
                     aFretboard.Barre(2) = j
                     If hasBarre Then
-                        brect = New Rectangle(New Point(Origin.X + Int(Gridspacing.X * (aBarre(0) + Offset)), Origin.Y + Gridspacing.Y * (Adjustment - 0.75)), _
+                        brect = New Rectangle(New Point(Origin.X + Int(Gridspacing.X * (previousBarre(0) + Offset)), Origin.Y + Gridspacing.Y * (Adjustment - 0.75)), _
                                                         New Size(New Point(Gridspacing.X, Gridspacing.Y * 7)))
 
                         SplitContainer1.Panel1.Invalidate(brect)
